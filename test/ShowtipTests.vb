@@ -1,0 +1,106 @@
+''' <summary>
+''' The pick-list's jobs, each through the dialog as the example builds it, against the database
+''' that test/run makes from db/schema.sql and example/data.sql.
+''' </summary>
+Public Class ShowtipTests
+    Const Items As String = "select=材料编号,材料名称,常用规格,材料分类,工种,单位,分类序号,分类编号,计划价格,总仓库存剩余,sysbh as ""SYSBH"""
+
+    Shared Sub New()
+        pubConn = New OdbcConnection("Driver={PostgreSQL Unicode};Server=localhost;Port=5432;Database=belvaria_test;Uid=belvaria;Pwd=belvaria;BoolsAsChar=0")
+        pubConn.Open()
+        pubEmpNo = "E001"
+        pubEmpNam = "张三"
+    End Sub
+
+    ''' <summary>The dialog from the example's command line, shown until its Shown work is done.</summary>
+    Private Shared Function Shown(ByVal ParamArray args As String()) As ufrmShowtip
+        Dim frm As ufrmShowtip = Program.Dialog({Items, "table=tbitem", "else=order by sysbh"}.Concat(args).ToArray())
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
+        Return DirectCast(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Sysbhs(ByVal hash As Hashtable) As String
+        Return String.Join(",", Enumerable.Range(1, hash.Count).Select(Function(i) DirectCast(hash(i), DataRow)("SYSBH")))
+    End Function
+
+    Private Shared Function GridSysbhs(ByVal frm As Form) As String
+        Return String.Join(",", Find(Of DataGridView)(frm, "dgvData").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("SYSBH").Value))
+    End Function
+
+    <Fact>
+    Public Sub Job1_QueryJoinsTheEmployeesRestrictionsOfTheModule()
+        Dim frm As ufrmShowtip = Shown("find=100", "import=1")
+        Assert.Equal("select " + Items.Substring(7) + " from tbitem where (1 = 1) and ( 工种 in (select 工种 from tbemp where gh='E001') ) order by sysbh", frm("", "", ""))
+        Assert.Equal("11,12", GridSysbhs(frm))
+        frm.Close()
+        Assert.Equal("11,12,13,14", GridSysbhs(Shown("find=", "import=1")))
+        pubEmpNo = "E002"
+        Assert.Equal("11,12,13,14", GridSysbhs(Shown("find=100", "import=1")))
+        pubEmpNo = "E001"
+    End Sub
+    <Fact>
+    Public Sub Job2_ShownFillsTheGridFromTheQuery()
+        Dim frm As ufrmShowtip = Shown("condition=1", "import=1", "check=1")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Assert.Equal("col0,材料编号,材料名称,常用规格,材料分类,工种,单位,分类序号,分类编号,计划价格,总仓库存剩余,SYSBH", _
+                     String.Join(",", grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name)))
+        Assert.Equal("选", grid.Columns(0).HeaderText)
+        Assert.False(grid.Columns("SYSBH").Visible)
+        Assert.Equal("11,12,13,14", GridSysbhs(frm))
+        Assert.True(Find(Of Panel)(frm, "pnlTop").Visible And Find(Of Panel)(frm, "pnlBottom").Visible And Find(Of RadioButton)(frm, "chkAll").Visible)
+        frm.Close()
+        frm = Shown()
+        Assert.False(Find(Of Panel)(frm, "pnlTop").Visible Or Find(Of Panel)(frm, "pnlBottom").Visible Or Find(Of RadioButton)(frm, "chkAll").Visible)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job5_ConfirmOrDoubleClickReturnsTheCurrentRowAndCloses()
+        Dim frm As ufrmShowtip = Shown("import=1")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Dim row As DataGridViewRow = grid.Rows(2)
+        grid.CurrentCell = row.Cells(1)
+        Find(Of Button)(frm, "btnImp").PerformClick()
+        Assert.Equal("13", Sysbhs(pubTempHash1))
+        Assert.Same(row, pubTempHash2(1))
+        Assert.True(frm.IsDisposed)
+        frm = Shown("import=1")
+        grid = Find(Of DataGridView)(frm, "dgvData")
+        grid.CurrentCell = grid.Rows(3).Cells(1)
+        GetType(ufrmShowtip).GetMethod("dgvData_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {grid, EventArgs.Empty})
+        Assert.Equal("14", Sysbhs(pubTempHash1))
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Job7_CancelOrEscClearsTheSelectionAndCloses()
+        For Each cancel As Action(Of Form) In {Sub(f As Form) Find(Of Button)(f, "btnCanc").PerformClick(), _
+                Sub(f As Form) GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Keys.Escape})}
+            Dim frm As ufrmShowtip = Shown("import=1")
+            Find(Of Button)(frm, "btnImp").PerformClick()
+            frm = Shown("import=1")
+            Assert.Equal(1, pubTempHash1.Count)
+            cancel(frm)
+            Assert.Equal(0, pubTempHash1.Count + pubTempHash2.Count)
+            Assert.True(frm.IsDisposed)
+        Next
+    End Sub
+    <Fact>
+    Public Sub Job2_GridShowsDatesAsYearMonthDayAndDataErrorsOnTheirRow()
+        Dim frm As ufrmShowtip = Program.Dialog({"select=date '2026-03-05' as 日期, sysbh as ""SYSBH""", "table=tbitem"})
+        frm.Show()
+        Application.DoEvents()
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Assert.Equal("2026-03-05", grid.Rows(0).Cells(0).FormattedValue)
+        Dim e As New DataGridViewDataErrorEventArgs(New FormatException("bad value"), 0, 1, DataGridViewDataErrorContexts.Formatting)
+        GetType(DataGridView).GetMethod("OnDataError", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {False, e})
+        Assert.Equal("bad value", grid.Rows(1).ErrorText)
+        Assert.False(e.ThrowException)
+        frm.Close()
+    End Sub
+End Class
