@@ -232,7 +232,6 @@ Public Class ufrmShowtip
         ' Fills TBFINDTMP from the combined query, restriction clause included.
         adtMain.SelectCommand.CommandText = Me("", "", "")
         adtMain.Fill(DsMain, "TBFINDTMP")
-        dgvData.DataMember = "TBFINDTMP"
         bsMain.DataMember = "TBFINDTMP"
         If thisCheck Then
             chk1 = New DataGridViewCheckBoxColumn
@@ -294,9 +293,7 @@ Public Class ufrmShowtip
         If Not thisCheck And thisImport Then
             If Not dgvData.CurrentRow Is Nothing Then
                 pubTempHash2.Add(1, dgvData.CurrentRow)
-                ' The grid row index is used as an index into the table's DefaultView, so the grid
-                ' order and the view order must match.
-                pubTempHash1.Add(1, DsMain.Tables("TBFINDTMP").DefaultView.Item(dgvData.CurrentRow.Index).Row)
+                pubTempHash1.Add(1, CType(dgvData.CurrentRow.DataBoundItem, DataRowView).Row)
             End If
         End If
         '复选的时候
@@ -304,7 +301,7 @@ Public Class ufrmShowtip
             For Each row1 In dgvData.Rows
                 If Not CBool(row1.Cells("col0").Value) Then Continue For
                 pubTempHash2.Add(i1, row1)
-                pubTempHash1.Add(i1, DsMain.Tables("TBFINDTMP").DefaultView.Item(row1.Index).Row)
+                pubTempHash1.Add(i1, CType(row1.DataBoundItem, DataRowView).Row)
                 i1 += 1
             Next
         End If
@@ -493,7 +490,7 @@ Public Class ufrmShowtip
                 If DirectCast(sender, RadioButton).Name = "chkAll" Then
                     row1.Cells("col0").Value = True
                 ElseIf DirectCast(sender, RadioButton).Name = "chkAllNo" Then
-                    row1.Cells("col0").Value = Not row1.Cells("col0").Value
+                    row1.Cells("col0").Value = Not CBool(row1.Cells("col0").Value)
                 End If
             Next
         End If

@@ -103,4 +103,52 @@ Public Class ShowtipTests
         Assert.False(e.ThrowException)
         frm.Close()
     End Sub
+    <Fact>
+    Public Sub Job3_KeywordFiltersTheGridOverTheSearchedColumns()
+        Dim frm As ufrmShowtip = Shown("condition=1", "import=1")
+        Dim key As TextBox = Find(Of TextBox)(frm, "txtKey")
+        key.Text = "松木"
+        Assert.Equal("13", GridSysbhs(frm))
+        key.Text = "*"
+        Assert.Equal("12,13", GridSysbhs(frm))
+        key.Text = ""
+        Assert.Equal("11,12,13,14", GridSysbhs(frm))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job3_PickUnderAFilterOrSortReturnsThePickedRow()
+        Dim frm As ufrmShowtip = Shown("condition=1", "import=1")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Find(Of TextBox)(frm, "txtKey").Text = "木"
+        grid.Sort(grid.Columns("材料编号"), ComponentModel.ListSortDirection.Descending)
+        Assert.Equal("14,13", GridSysbhs(frm))
+        Dim row As DataGridViewRow = grid.Rows(1)
+        Dim picked As DataRow = DirectCast(row.DataBoundItem, DataRowView).Row
+        grid.CurrentCell = row.Cells(1)
+        Find(Of Button)(frm, "btnImp").PerformClick()
+        Assert.Same(picked, pubTempHash1(1))
+        Assert.Same(row, pubTempHash2(1))
+        Assert.Equal("13", Sysbhs(pubTempHash1))
+    End Sub
+
+    <Fact>
+    Public Sub Job6_MultiPickReturnsTheCheckedRows()
+        Dim frm As ufrmShowtip = Shown("import=1", "check=1")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Dim rows As DataGridViewRow() = {grid.Rows(0), grid.Rows(2)}
+        rows(0).Cells("col0").Value = True
+        rows(1).Cells("col0").Value = True
+        Find(Of RadioButton)(frm, "Checkbox1").PerformClick()
+        Find(Of Button)(frm, "btnImp").PerformClick()
+        Assert.Equal("11,13", Sysbhs(pubTempHash1))
+        Assert.Equal(rows, {pubTempHash2(1), pubTempHash2(2)})
+        frm = Shown("import=1", "check=1")
+        Find(Of RadioButton)(frm, "chkAllNo").PerformClick()
+        Assert.All(Find(Of DataGridView)(frm, "dgvData").Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(True, r.Cells("col0").Value))
+        Find(Of RadioButton)(frm, "chkAll").PerformClick()
+        Find(Of RadioButton)(frm, "chkAllNo").PerformClick()
+        Find(Of Button)(frm, "btnImp").PerformClick()
+        Assert.Equal(0, pubTempHash1.Count + pubTempHash2.Count)
+    End Sub
 End Class
