@@ -517,9 +517,8 @@ Public Class ufrmShowtip
         lid = ParseBH(CStr(tvData.SelectedNode.Tag), True).ToString
         istyp += "(" + colSYSBH + " in (select " + colSYSBH + " from " + colTABLE + " where "
         istyp += "(" + colTYPID + "=0" + lid + ") or "
-        ' Matches the selected category and its direct children only. Deeper levels are not
-        ' included.
-        istyp += "(" + colTYPID + " in (select sysbh from " + treeView + " where parentbh=0" + lid + " )) "
+        ' Matches the selected category and every category under it, as the tree holds them.
+        istyp += "(" + colTYPID + " in (0" + ChildIds(tvData.SelectedNode.Nodes) + ")) "
         istyp += "))"
         ' The tree clause is added to thisFilter only while the SQL is built, then restored. This
         ' stops clauses from piling up across selections. treeWhere is reused as scratch storage.
@@ -531,5 +530,13 @@ Public Class ufrmShowtip
         adtMain.Fill(DsMain, "TBFINDTMP")
         sysUtils.closeAll(Me)
     End Sub
+    ''' <summary>The id of every node under nodes, each as ",0" + id.</summary>
+    Private Function ChildIds(ByVal nodes As TreeNodeCollection) As String
+        Dim ids As String = ""
+        For Each nd As TreeNode In nodes
+            ids += ",0" + ParseBH(CStr(nd.Tag), True) + ChildIds(nd.Nodes)
+        Next
+        Return ids
+    End Function
 #End Region
 End Class

@@ -151,4 +151,26 @@ Public Class ShowtipTests
         Find(Of Button)(frm, "btnImp").PerformClick()
         Assert.Equal(0, pubTempHash1.Count + pubTempHash2.Count)
     End Sub
+    <Fact>
+    Public Sub Job4_CategoryTreeListsTheItemsUnderTheSelectedCategory()
+        Dim frm As ufrmShowtip = Shown("condition=1", "tree=tbcltyp", "sysbh=sysbh", "typtable=tbitemtyp", "typid=typid")
+        Dim tree As TreeView = Find(Of TreeView)(frm, "tvData")
+        Dim view As CheckBox = Find(Of CheckBox)(frm, "chkView")
+        Assert.True(view.Visible And view.Checked And tree.Visible And tree.Nodes(0).IsExpanded)
+        Dim leaf As TreeNode = tree.Nodes(0).Nodes(0).Nodes(0)
+        Assert.Equal({"原材料", "钢材", "螺纹钢"}, {leaf.Parent.Parent.Text, leaf.Parent.Text, leaf.Text})
+        Assert.Equal({0, 1, 2}, {leaf.Parent.Parent.ImageIndex, leaf.Parent.ImageIndex, leaf.ImageIndex})
+        tree.SelectedNode = tree.Nodes(0)
+        Assert.Equal("11,12,13", GridSysbhs(frm))
+        tree.SelectedNode = leaf
+        Assert.Equal("12", GridSysbhs(frm))
+        frm.thisFilter = "工种='木工'"
+        tree.SelectedNode = tree.Nodes(0)
+        Assert.Equal("13", GridSysbhs(frm))
+        frm.thisFilter = ""
+        view.Checked = False
+        Assert.False(tree.Visible)
+        Assert.Equal("11,12,13,14", GridSysbhs(frm))
+        frm.Close()
+    End Sub
 End Class
