@@ -406,7 +406,7 @@ Public Class ufrmShowtip
                     drNew("TXT05N") = 0
                     drNew("CRTGH") = pubEmpNo
                     drNew("CRTNAM") = pubEmpNam
-                    drNew("CRTDAT") = Format(Today.Date, "yyyy-MM-dd") + " " + Format(TimeOfDay, "hh:mm")
+                    drNew("CRTDAT") = Format(Today.Date, "yyyy-MM-dd") + " " + Format(TimeOfDay, "HH:mm")
                     drNew("SHJG") = 0
                     drNew("SHZT") = readValue("未审核", ShowTyp)
                     drNew("SHGH") = ""
@@ -423,9 +423,8 @@ Public Class ufrmShowtip
                     row1 = DirectCast(pubTempHash2.Item(i), DataGridViewRow)
                     drNew = thisTable.NewRow()
                     drNew("BH") = 0
-                    ' Line numbers follow selection order and start at 1 on every import. They are
-                    ' not continued from rows already in thisTable.
-                    drNew("進貨項次") = i
+                    ' Line numbers follow selection order and continue from the rows already in thisTable.
+                    drNew("進貨項次") = thisTable.Rows.Count + 1
                     drNew("料品編號") = readValue(row1.Cells("材料编号").Value, "").ToString
                     drNew("DZRNAM") = readValue(row1.Cells("材料名称").Value, "").ToString
                     drNew("領用單位") = readValue(row1.Cells("常用规格").Value, "").ToString

@@ -173,4 +173,50 @@ Public Class ShowtipTests
         Assert.Equal("11,12,13,14", GridSysbhs(frm))
         frm.Close()
     End Sub
+    Private Shared Function Column(ByVal table As DataTable, ByVal name As String) As String
+        Return String.Join(",", table.Rows.Cast(Of DataRow).Select(Function(r) r(name)))
+    End Function
+
+    <Fact>
+    Public Sub Job8_ImportAppendsAPlanRowPerPickAndStaysOpen()
+        Dim frm As ufrmShowtip = Shown("import=1", "top=1", "tag=250020")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        Dim before As Date = Now
+        For Each i As Integer In {0, 1, 2}
+            grid.CurrentCell = grid.Rows(i).Cells(1)
+            Find(Of Button)(frm, "btnImp").PerformClick()
+        Next
+        Assert.False(frm.IsDisposed)
+        Dim plan As DataTable = frm.thisTable
+        Assert.Equal("GC-001,GC-002,MC-001", Column(plan, "KMBH"))
+        Assert.Equal("圆钢,螺纹钢,松木方", Column(plan, "KMMC"))
+        Assert.Equal("2,3,4", Column(plan, "TYPID"))
+        Assert.Equal("钢材,螺纹钢,木材", Column(plan, "TYPNAM"))
+        Assert.Equal("吨,吨,方", Column(plan, "DWZDW"))
+        Assert.Equal("11,12,13", Column(plan, "DAT06N"))
+        Assert.Equal("202612,202612,202612", Column(plan, "YER"))
+        Assert.Equal("E001", plan.Rows(0)("CRTGH"))
+        Assert.Contains(plan.Rows(2)("CRTDAT").ToString, {Format(before, "yyyy-MM-dd HH:mm"), Format(Now, "yyyy-MM-dd HH:mm")})
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job9_ImportAppendsReceiptLinesNumberedOnFromThoseThere()
+        Dim frm As ufrmShowtip = Shown("import=1", "check=1", "top=1", "tag=120140")
+        Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
+        For Each picks As Boolean() In {New Boolean() {True, True, False}, New Boolean() {False, False, True}}
+            For i As Integer = 0 To 2
+                grid.Rows(i).Cells("col0").Value = picks(i)
+            Next
+            Find(Of Button)(frm, "btnImp").PerformClick()
+        Next
+        Assert.False(frm.IsDisposed)
+        Dim receipt As DataTable = frm.thisTable
+        Assert.Equal("1,2,3", Column(receipt, "進貨項次"))
+        Assert.Equal("GC-001,GC-002,MC-001", Column(receipt, "料品編號"))
+        Assert.Equal("4200.00,4350.00,1800.00", Column(receipt, "單價"))
+        Assert.Equal("11,12,13", Column(receipt, "YGRK"))
+        Assert.Equal("202612,202612,202612", Column(receipt, "入庫日期"))
+        frm.Close()
+    End Sub
 End Class
