@@ -7,7 +7,7 @@ Public Class sysUtils
     ''' single-quoted form, the only one the forms use.
     ''' </summary>
     Public Shared Function AddYh(ByVal strText As String, ByVal intTyp As Integer) As String
-        Return "'" + CStr(strText & "").Replace("'", "''") + "'"
+        Return "'" + (strText & "").Replace("'", "''") + "'"
     End Function
 
     ''' <summary>
