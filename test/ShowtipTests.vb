@@ -143,6 +143,11 @@ Public Class ShowtipTests
         Find(Of Button)(frm, "btnImp").PerformClick()
         Assert.Equal("11,13", Sysbhs(pubTempHash1))
         Assert.Equal(rows, {pubTempHash2(1), pubTempHash2(2)})
+        frm = Shown("condition=1", "import=1", "check=1")
+        Find(Of TextBox)(frm, "txtKey").Text = "木"
+        Find(Of DataGridView)(frm, "dgvData").Rows(1).Cells("col0").Value = True
+        Find(Of Button)(frm, "btnImp").PerformClick()
+        Assert.Equal("14", Sysbhs(pubTempHash1))
         frm = Shown("import=1", "check=1")
         Find(Of RadioButton)(frm, "chkAllNo").PerformClick()
         Assert.All(Find(Of DataGridView)(frm, "dgvData").Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(True, r.Cells("col0").Value))
