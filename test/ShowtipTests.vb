@@ -33,7 +33,7 @@ Public Class ShowtipTests
     End Function
 
     <Fact>
-    Public Sub Job1_QueryJoinsTheEmployeesRestrictionsOfTheModule()
+    Public Sub QueryJoinsTheEmployeesRestrictionsOfTheModule()
         Dim frm As ufrmShowtip = Shown("find=100", "import=1")
         Assert.Equal("select " + Items.Substring(7) + " from tbitem where (1 = 1) and ( 工种 in (select 工种 from tbemp where gh='E001') ) order by sysbh", frm("", "", ""))
         Assert.Equal("11,12", GridSysbhs(frm))
@@ -44,7 +44,7 @@ Public Class ShowtipTests
         pubEmpNo = "E001"
     End Sub
     <Fact>
-    Public Sub Job2_ShownFillsTheGridFromTheQuery()
+    Public Sub ShownFillsTheGridFromTheQuery()
         Dim frm As ufrmShowtip = Shown("condition=1", "import=1", "check=1")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         Assert.Equal("col0,材料编号,材料名称,常用规格,材料分类,工种,单位,分类序号,分类编号,计划价格,总仓库存剩余,SYSBH", _
@@ -60,7 +60,7 @@ Public Class ShowtipTests
     End Sub
 
     <Fact>
-    Public Sub Job5_ConfirmOrDoubleClickReturnsTheCurrentRowAndCloses()
+    Public Sub ConfirmOrDoubleClickReturnsTheCurrentRowAndCloses()
         Dim frm As ufrmShowtip = Shown("import=1")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         Dim row As DataGridViewRow = grid.Rows(2)
@@ -78,7 +78,7 @@ Public Class ShowtipTests
     End Sub
 
     <Fact>
-    Public Sub Job7_CancelOrEscClearsTheSelectionAndCloses()
+    Public Sub CancelOrEscClearsTheSelectionAndCloses()
         For Each cancel As Action(Of Form) In {Sub(f As Form) Find(Of Button)(f, "btnCanc").PerformClick(), _
                 Sub(f As Form) GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Keys.Escape})}
             Dim frm As ufrmShowtip = Shown("import=1")
@@ -91,7 +91,7 @@ Public Class ShowtipTests
         Next
     End Sub
     <Fact>
-    Public Sub Job2_GridShowsDatesAsYearMonthDayAndDataErrorsOnTheirRow()
+    Public Sub GridShowsDatesAsYearMonthDayAndDataErrorsOnTheirRow()
         Dim frm As ufrmShowtip = Program.Dialog({"select=date '2026-03-05' as 日期, sysbh as ""SYSBH""", "table=tbitem"})
         frm.Show()
         Application.DoEvents()
@@ -104,7 +104,7 @@ Public Class ShowtipTests
         frm.Close()
     End Sub
     <Fact>
-    Public Sub Job3_KeywordFiltersTheGridOverTheSearchedColumns()
+    Public Sub KeywordFiltersTheGridOverTheSearchedColumns()
         Dim frm As ufrmShowtip = Shown("condition=1", "import=1")
         Dim key As TextBox = Find(Of TextBox)(frm, "txtKey")
         key.Text = "松木"
@@ -117,7 +117,7 @@ Public Class ShowtipTests
     End Sub
 
     <Fact>
-    Public Sub Job3_PickUnderAFilterOrSortReturnsThePickedRow()
+    Public Sub PickUnderAFilterOrSortReturnsThePickedRow()
         Dim frm As ufrmShowtip = Shown("condition=1", "import=1")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         Find(Of TextBox)(frm, "txtKey").Text = "木"
@@ -133,7 +133,7 @@ Public Class ShowtipTests
     End Sub
 
     <Fact>
-    Public Sub Job6_MultiPickReturnsTheCheckedRows()
+    Public Sub MultiPickReturnsTheCheckedRows()
         Dim frm As ufrmShowtip = Shown("import=1", "check=1")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         Dim rows As DataGridViewRow() = {grid.Rows(0), grid.Rows(2)}
@@ -157,7 +157,7 @@ Public Class ShowtipTests
         Assert.Equal(0, pubTempHash1.Count + pubTempHash2.Count)
     End Sub
     <Fact>
-    Public Sub Job4_CategoryTreeListsTheItemsUnderTheSelectedCategory()
+    Public Sub CategoryTreeListsTheItemsUnderTheSelectedCategory()
         Dim frm As ufrmShowtip = Shown("condition=1", "tree=tbcltyp", "sysbh=sysbh", "typtable=tbitemtyp", "typid=typid")
         Dim tree As TreeView = Find(Of TreeView)(frm, "tvData")
         Dim view As CheckBox = Find(Of CheckBox)(frm, "chkView")
@@ -183,7 +183,7 @@ Public Class ShowtipTests
     End Function
 
     <Fact>
-    Public Sub Job8_ImportAppendsAPlanRowPerPickAndStaysOpen()
+    Public Sub ImportAppendsAPlanRowPerPickAndStaysOpen()
         Dim frm As ufrmShowtip = Shown("import=1", "top=1", "tag=250020")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         Dim before As Date = Now
@@ -206,7 +206,7 @@ Public Class ShowtipTests
     End Sub
 
     <Fact>
-    Public Sub Job9_ImportAppendsReceiptLinesNumberedOnFromThoseThere()
+    Public Sub ImportAppendsReceiptLinesNumberedOnFromThoseThere()
         Dim frm As ufrmShowtip = Shown("import=1", "check=1", "top=1", "tag=120140")
         Dim grid As DataGridView = Find(Of DataGridView)(frm, "dgvData")
         For Each picks As Boolean() In {New Boolean() {True, True, False}, New Boolean() {False, False, True}}
