@@ -23,7 +23,7 @@ Partial Class ufrmShowtip
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ufrmShowtip))
         Me.pnlTop = New System.Windows.Forms.Panel
         Me.chkView = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnFilter = New System.Windows.Forms.Button
         Me.txtKey = New System.Windows.Forms.TextBox
         Me.lbFind = New System.Windows.Forms.Label
         Me.pnlClient = New System.Windows.Forms.Panel
@@ -33,7 +33,7 @@ Partial Class ufrmShowtip
         Me.img = New System.Windows.Forms.ImageList(Me.components)
         Me.pnlBottom = New System.Windows.Forms.Panel
         Me.chkAllNo = New System.Windows.Forms.RadioButton
-        Me.Checkbox1 = New System.Windows.Forms.RadioButton
+        Me.chkCustom = New System.Windows.Forms.RadioButton
         Me.chkAll = New System.Windows.Forms.RadioButton
         Me.btnCanc = New System.Windows.Forms.Button
         Me.btnImp = New System.Windows.Forms.Button
@@ -54,7 +54,7 @@ Partial Class ufrmShowtip
         'pnlTop
         '
         Me.pnlTop.Controls.Add(Me.chkView)
-        Me.pnlTop.Controls.Add(Me.Button1)
+        Me.pnlTop.Controls.Add(Me.btnFilter)
         Me.pnlTop.Controls.Add(Me.txtKey)
         Me.pnlTop.Controls.Add(Me.lbFind)
         Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Top
@@ -76,15 +76,15 @@ Partial Class ufrmShowtip
         Me.chkView.UseVisualStyleBackColor = True
         Me.chkView.Visible = False
         '
-        'Button1
+        'btnFilter
         '
-        Me.Button1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Button1.Location = New System.Drawing.Point(599, 3)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(61, 26)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "过滤"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnFilter.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.btnFilter.Location = New System.Drawing.Point(599, 3)
+        Me.btnFilter.Name = "btnFilter"
+        Me.btnFilter.Size = New System.Drawing.Size(61, 26)
+        Me.btnFilter.TabIndex = 2
+        Me.btnFilter.Text = "过滤"
+        Me.btnFilter.UseVisualStyleBackColor = True
         '
         'txtKey
         '
@@ -164,7 +164,7 @@ Partial Class ufrmShowtip
         'pnlBottom
         '
         Me.pnlBottom.Controls.Add(Me.chkAllNo)
-        Me.pnlBottom.Controls.Add(Me.Checkbox1)
+        Me.pnlBottom.Controls.Add(Me.chkCustom)
         Me.pnlBottom.Controls.Add(Me.chkAll)
         Me.pnlBottom.Controls.Add(Me.btnCanc)
         Me.pnlBottom.Controls.Add(Me.btnImp)
@@ -187,17 +187,17 @@ Partial Class ufrmShowtip
         Me.chkAllNo.Text = "反选"
         Me.chkAllNo.UseVisualStyleBackColor = True
         '
-        'Checkbox1
+        'chkCustom
         '
-        Me.Checkbox1.AutoSize = True
-        Me.Checkbox1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Checkbox1.Location = New System.Drawing.Point(20, 10)
-        Me.Checkbox1.Name = "Checkbox1"
-        Me.Checkbox1.Size = New System.Drawing.Size(67, 18)
-        Me.Checkbox1.TabIndex = 6
-        Me.Checkbox1.TabStop = True
-        Me.Checkbox1.Text = "自定义"
-        Me.Checkbox1.UseVisualStyleBackColor = True
+        Me.chkCustom.AutoSize = True
+        Me.chkCustom.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.chkCustom.Location = New System.Drawing.Point(20, 10)
+        Me.chkCustom.Name = "chkCustom"
+        Me.chkCustom.Size = New System.Drawing.Size(67, 18)
+        Me.chkCustom.TabIndex = 6
+        Me.chkCustom.TabStop = True
+        Me.chkCustom.Text = "自定义"
+        Me.chkCustom.UseVisualStyleBackColor = True
         '
         'chkAll
         '
@@ -293,12 +293,12 @@ Partial Class ufrmShowtip
     Friend WithEvents upcommandMain As System.Data.Odbc.OdbcCommand
     Friend WithEvents btnCanc As System.Windows.Forms.Button
     Friend WithEvents btnImp As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnFilter As System.Windows.Forms.Button
     Friend WithEvents txtKey As System.Windows.Forms.TextBox
     Friend WithEvents lbFind As System.Windows.Forms.Label
     Friend WithEvents bsMain As System.Windows.Forms.BindingSource
     Friend WithEvents chkAllNo As System.Windows.Forms.RadioButton
-    Friend WithEvents Checkbox1 As System.Windows.Forms.RadioButton
+    Friend WithEvents chkCustom As System.Windows.Forms.RadioButton
     Friend WithEvents chkAll As System.Windows.Forms.RadioButton
     Friend WithEvents chkView As System.Windows.Forms.CheckBox
     Friend WithEvents tvData As System.Windows.Forms.TreeView

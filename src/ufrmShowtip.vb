@@ -194,7 +194,7 @@ Public Class ufrmShowtip
         pnlTop.Visible = thisCondition
         pnlBottom.Visible = thisImport
         iniGrid(False)
-        Checkbox1.Visible = thisCheck
+        chkCustom.Visible = thisCheck
         chkAllNo.Visible = thisCheck
         chkAll.Visible = thisCheck
         ' The category tree is offered only when all four names are set. Checking the box here
@@ -260,7 +260,7 @@ Public Class ufrmShowtip
         dgvData.AutoResizeColumns()
     End Sub
     '模糊查询
-    Private Sub btnClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKey.TextChanged, Button1.Click
+    Private Sub btnClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKey.TextChanged, btnFilter.Click
         Dim fn As String = ""
         Dim intSt, intEn As Integer
         If thisCheck Then intSt = 1 Else intSt = 0
@@ -482,7 +482,7 @@ Public Class ufrmShowtip
     ''' 全选 checks every row and 反选 inverts each one. 自定义 changes nothing. Only rows that pass the
     ''' current filter are touched.
     ''' </summary>
-    Private Sub chkAllNo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAll.Click, chkAllNo.Click, Checkbox1.Click
+    Private Sub chkAllNo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAll.Click, chkAllNo.Click, chkCustom.Click
         Dim row1 As DataGridViewRow
         If thisCheck And thisImport Then
             For Each row1 In dgvData.Rows

@@ -139,7 +139,7 @@ Public Class ShowtipTests
         Dim rows As DataGridViewRow() = {grid.Rows(0), grid.Rows(2)}
         rows(0).Cells("col0").Value = True
         rows(1).Cells("col0").Value = True
-        Find(Of RadioButton)(frm, "Checkbox1").PerformClick()
+        Find(Of RadioButton)(frm, "chkCustom").PerformClick()
         Find(Of Button)(frm, "btnImp").PerformClick()
         Assert.Equal("11,13", Sysbhs(pubTempHash1))
         Assert.Equal(rows, {pubTempHash2(1), pubTempHash2(2)})
