@@ -104,7 +104,7 @@ Public Class ufrmShowtip
     Default Public Property thisSql(ByVal vSel As String, Optional ByVal vWhe As String = "", Optional ByVal vEls As String = "") As String
         Get
             '查询条件
-            Dim st3 As String = " (1=1) "
+            Dim strLimit As String = " (1=1) "
             '权限查询
             If findModBH <> "" Then
                 ' Loads the findsql of every restriction of type 限制 for this module that is
@@ -121,19 +121,19 @@ Public Class ufrmShowtip
                     pubStrTmp3 = returnStr(pubStrTmp3.ToString.Trim = "", "", pubStrTmp3 + " and ")
                     pubStrTmp3 = pubStrTmp3 + " " + readValue(pubRead1.GetValue(1), "") + " "
                 End While
-                st3 = returnStr(pubStrTmp3.ToString.Trim = "", "(1=1)", "(" + pubStrTmp3 + ")")
+                strLimit = returnStr(pubStrTmp3.ToString.Trim = "", "(1=1)", "(" + pubStrTmp3 + ")")
                 ' Restriction fragments may use @EmpNo, which is replaced by the employee number
                 ' as plain text.
-                st3 = st3.Replace("@EmpNo", pubEmpNo)
+                strLimit = strLimit.Replace("@EmpNo", pubEmpNo)
             End If
             ' Shape: select S from T where W and Filter and Restriction Else. Any ORDER BY has to
             ' come in through strEls, since strEls is placed last.
             strExp = "select " + strSel + " from " + strTab + _
                                      " where " + returnStr(strWhe.Trim = "", "(1 = 1)", strWhe)
-            strExp = strExp + returnStr(thisFilter = "", "", " and " + thisFilter) + " and " + st3 + " " + strEls
+            strExp = strExp + returnStr(thisFilter = "", "", " and " + thisFilter) + " and " + strLimit + " " + strEls
             ' The same clause without the select part. strTmpwhe holds only the where and trailing
             ' clauses.
-            strTmpwhe = " where " + returnStr(strWhe.Trim = "", "(1 = 1)", strWhe) + returnStr(thisFilter = "", "", " and " + thisFilter) + " and " + st3 + " " + strEls
+            strTmpwhe = " where " + returnStr(strWhe.Trim = "", "(1 = 1)", strWhe) + returnStr(thisFilter = "", "", " and " + thisFilter) + " and " + strLimit + " " + strEls
             Return strExp
         End Get
         Set(ByVal value As String)
@@ -308,10 +308,10 @@ Public Class ufrmShowtip
         ' Year and month parameters are joined with their spaces removed, then used as a filter
         ' value.
         If ShowTop Then
-            Dim up, down As String
-            up = readValue(getFieldValue("tbcwparam", "valstr", "where namstr='ysnownian'"), "")
-            down = readValue(getFieldValue("tbcwparam", "valstr", "where namstr='ysnowyue'"), "")
-            Dim ys As String = up + down    '月份和年份只是作为过滤查询条件，所以没有必要查询出空格的数据
+            Dim strYear, strMonth As String
+            strYear = readValue(getFieldValue("tbcwparam", "valstr", "where namstr='ysnownian'"), "")
+            strMonth = readValue(getFieldValue("tbcwparam", "valstr", "where namstr='ysnowyue'"), "")
+            Dim ys As String = strYear + strMonth    '月份和年份只是作为过滤查询条件，所以没有必要查询出空格的数据
             ys = ys.Replace(" ", "")
             '往上传递数据（简单验证数据，具体内容不验证）
             If readValue(Me.Tag, "") = "250020" Then
@@ -342,7 +342,7 @@ Public Class ufrmShowtip
                     drNew("ISDJXJ") = False
                     drNew("DWZDW") = readValue(row1.Cells("单位").Value, "").ToString
                     ' DWRATE takes only the year part.
-                    drNew("DWRATE") = up
+                    drNew("DWRATE") = strYear
                     drNew("ISKHWL") = False
                     drNew("ISBMWL") = False
                     drNew("ISRYWL") = False
