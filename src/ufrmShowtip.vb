@@ -118,10 +118,10 @@ Public Class ufrmShowtip
                 While pubRead1.Read
                     ' Joins the fragments with AND. For rows "a=1" and "b=2" the result is "( a=1
                     ' and  b=2 )". With no rows the result is "(1=1)".
-                    pubStrTmp3 = returnStr(pubStrTmp3.ToString.Trim = "", "", pubStrTmp3 + " and ")
+                    pubStrTmp3 = returnStr(pubStrTmp3.Trim = "", "", pubStrTmp3 + " and ")
                     pubStrTmp3 = pubStrTmp3 + " " + readValue(pubRead1.GetValue(1), "") + " "
                 End While
-                strLimit = returnStr(pubStrTmp3.ToString.Trim = "", "(1=1)", "(" + pubStrTmp3 + ")")
+                strLimit = returnStr(pubStrTmp3.Trim = "", "(1=1)", "(" + pubStrTmp3 + ")")
                 ' Restriction fragments may use @EmpNo, which is replaced by the employee number
                 ' as plain text.
                 strLimit = strLimit.Replace("@EmpNo", pubEmpNo)
@@ -406,7 +406,7 @@ Public Class ufrmShowtip
                     drNew("TXT05N") = 0
                     drNew("CRTGH") = pubEmpNo
                     drNew("CRTNAM") = pubEmpNam
-                    drNew("CRTDAT") = Format(Today.Date, "yyyy-MM-dd") + " " + Format(TimeOfDay, "HH:mm")
+                    drNew("CRTDAT") = Format(Today, "yyyy-MM-dd") + " " + Format(TimeOfDay, "HH:mm")
                     drNew("SHJG") = 0
                     drNew("SHZT") = readValue("未审核", ShowTyp)
                     drNew("SHGH") = ""
@@ -513,7 +513,7 @@ Public Class ufrmShowtip
         Dim lid As String
         ' Prefixing "0" keeps the SQL valid when the id is empty. For example, "12" becomes 012,
         ' which still equals 12.
-        lid = ParseBH(CStr(tvData.SelectedNode.Tag), True).ToString
+        lid = ParseBH(CStr(tvData.SelectedNode.Tag), True)
         istyp += "(" + colSYSBH + " in (select " + colSYSBH + " from " + colTABLE + " where "
         istyp += "(" + colTYPID + "=0" + lid + ") or "
         ' Matches the selected category and every category under it, as the tree holds them.
